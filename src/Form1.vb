@@ -9,8 +9,8 @@ Private Sub txtScanChan_TextChanged(ByVal eventSender As System.Object, ByVal ev
         Exit Sub
     End If
 
-    If Me.EditChan.Text = "0" Or Me.EditChan.Text = "1" Or _
-       Me.EditChan.Text = "6" Or Me.EditChan.Text = "7" Then
+    If Me.txtScanChan.Text = "0" Or Me.txtScanChan.Text = "1" Or _
+       Me.txtScanChan.Text = "6" Or Me.txtScanChan.Text = "7" Then
         M_203.scanChan = CShort(Me.txtScanChan.Text)
         setPtr_()
 

@@ -271,8 +271,8 @@ FileError:
 	Public Sub Wait(ByRef WaitTime As Object)
         Dim Finish As Double
 
-        Finish = Timer + WaitTime
-        Do While Finish > Timer
+        Finish = VB.Timer + WaitTime
+        Do While Finish > VB.Timer
             System.Windows.Forms.Application.DoEvents()
         Loop
 	End Sub
