@@ -426,7 +426,7 @@ Private Sub BtnSignOn_Click(ByVal eventSender As System.Object, ByVal eventArgs 
     ' This pushes the defaults above to the library before SignOn uses them.
     setPtr_()
     EchoTestFlg = 0
-    retVal = SignOn(EchoTestFlg, 0)
+    retVal = SignOn(EchoTestFlg, fDebugFile)
 
     If retVal = 0 Then
         EditMsg.Text = EditMsg.Text & vbCrLf & "Initial SignOn call succeeded"
@@ -668,7 +668,7 @@ Private Sub Form1_Load(ByVal eventSender As System.Object, ByVal eventArgs As Sy
     M_203.wordCnt = 3
     fSignedOn = 0
     CheckDAC1.Checked = True
-    fDebugFile = 0 'not used in this app, normally 0
+    fDebugFile = 0 'set by CheckDbgFile before signing on, normally 0
     fInvalidChanChange = 0 'not used in this app, normally 0
     threadRun = False
     curChan = 7

@@ -10,4 +10,13 @@ Public Class StartTests
         Assert.Equal("203 VB.NET Sample Application", Form.Text)
         Assert.Equal("3", Form.EditCOM.Text)
     End Sub
+
+    <Fact>
+    Public Sub StartWithoutM203CfgTakesTheDefaults()
+        IO.File.Delete(CfgPath)
+        Start()
+        Assert.Equal("1", Form.EditCOM.Text)
+        Assert.Equal("256", Form.EditDigOut.Text)
+        Assert.Equal("255", Form.EditDigIn.Text)
+    End Sub
 End Class
