@@ -149,9 +149,9 @@ Private Sub btnStartScan_Click(ByVal eventSender As System.Object, ByVal eventAr
                 Exit Do
             End If
 
-            TextBox2.Text = CStr(M_203.rawCount)
-
             getPtr_()
+
+            TextBox2.Text = CStr(M_203.rawCount)
 
             setPtr_()
             Gconv()

@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Windows.Forms
-Imports Xunit
-
 ' One window at a time, as in the program.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 

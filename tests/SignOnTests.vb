@@ -1,5 +1,3 @@
-Imports Xunit
-
 Public Class SignOnTests
     Inherits Harness
 
@@ -14,13 +12,27 @@ Public Class SignOnTests
     End Sub
 
     <Fact>
-    Public Sub SignOnOnAnotherPortFailsAndLeavesTheControlsDisabled()
-        WriteCfg(Nothing, "0,0,COM4,32767,0,1,1,120,128")
+    Public Sub TheNextSignOnUsesTheChangedComPortAndFailsOnAnotherPort()
         Start()
+        Form.EditCOM.Text = "4"
+        Form.BtnCOM.PerformClick()
+        Assert.Contains("COM port changed", Form.EditMsg.Text)
         Form.BtnSignOn.PerformClick()
         Assert.Contains("Initial SignOn call failed", Form.EditMsg.Text)
         Assert.NotEqual("Signed on", Form.LabelWait.Text)
         Assert.False(Form.BtnGetConversion.Enabled)
         Assert.False(Form.ThreadOrTimerStartStop.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub DebugFileCheckedBeforeSignOnGetsTheDriversLines()
+        File.Delete("Debug_203")
+        Start()
+        Form.CheckDbgFile.CheckState = CheckState.Checked
+        Form.BtnSignOn.PerformClick()
+        Form.BtnDigIn.PerformClick()
+        Dim lines = File.ReadAllText("Debug_203")
+        Assert.Contains("SignOn", lines)
+        Assert.Contains("GetDigIn", lines)
     End Sub
 End Class
