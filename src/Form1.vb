@@ -286,7 +286,7 @@ Private Sub BtnGetConversion_Click(ByVal eventSender As System.Object, ByVal eve
 
         setPtr_()
         'select DAC 2 output
-        retVal = ChangeAnalogOutput(1)
+        retVal = ChangeAnalogOutput(2)
         getPtr_()
         If retVal = 0 Then
             EditMsg.Text = EditMsg.Text & vbCrLf & "M_203.dac2volts initialized"
@@ -461,8 +461,9 @@ End Sub
 Private Sub EditCOM_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles EditCOM.TextChanged
 End Sub
 Private Sub BtnCOM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BtnCOM.Click
-    ' The box is 1-based and comPort is 0-based, so "3" stores 2. Non-numeric text throws at CDbl.
-    M_203.comPort = CShort(CDbl(EditCOM.Text) - 1)
+    ' The box is 1-based and comPort is 0-based, so "3" stores 2. Val reads an empty or non-numeric
+    ' box as 0, a port that no board answers on.
+    M_203.comPort = CShort(Val(EditCOM.Text) - 1)
 
     EditMsg.Text = EditMsg.Text & vbCrLf & "COM port changed"
 End Sub
@@ -471,17 +472,17 @@ Private Sub EditChan_TextChanged(ByVal eventSender As System.Object, ByVal event
     Debug.Print("Testing Procs:")
 
     ' Setting EditChan.Text to "" below raises this event again. This flag makes that second pass
-    ' exit before the numeric comparisons, where an empty string cannot be converted to a number.
-    If (fInvalidChanChange = True) Then
+    ' exit before the checks, as does a box the user has cleared.
+    If (fInvalidChanChange = True) Or EditChan.Text = "" Then
         fInvalidChanChange = False
         Exit Sub
     End If
 
     'verify that user is entering a valid channel
-    If (EditChan.Text = 0) Then
-    ElseIf (EditChan.Text = 1) Then
-    ElseIf (EditChan.Text = 6) Then
-    ElseIf (EditChan.Text = 7) Then
+    If (EditChan.Text = "0") Then
+    ElseIf (EditChan.Text = "1") Then
+    ElseIf (EditChan.Text = "6") Then
+    ElseIf (EditChan.Text = "7") Then
     Else
         EditMsg.Text = EditMsg.Text & vbCrLf & "invalid channel entry"
         fInvalidChanChange = True
@@ -529,9 +530,10 @@ Private Sub BtnChan_Click(ByVal eventSender As System.Object, ByVal eventArgs As
 End Sub
 Private Sub EditDigOut_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles EditDigOut.TextChanged
 
-    ' The text is compared as a number, and values above one byte are rejected. Restoring the text
-    ' raises this event again with the last sent word.
-    If (EditDigOut.Text > 255) Then
+    ' The text is compared as a number, Val reading an empty or non-numeric box as 0, and values
+    ' above one byte are rejected. Restoring the text raises this event again with the last sent
+    ' word.
+    If (Val(EditDigOut.Text) > 255) Then
         EditMsg.Text = EditMsg.Text & vbCrLf & "invalid digital output entry"
         EditDigOut.Text = CStr(M_203.digOutWord)
         BtnDigOut.Text = "Dig. Out"
@@ -548,10 +550,10 @@ Private Sub EditDigOut_TextChanged(ByVal eventSender As System.Object, ByVal eve
 
 End Sub
 ''' <summary>
-''' CInt throws on empty or non-numeric text.
+''' Val reads an empty or non-numeric box as 0, as EditDigOut_TextChanged does.
 ''' </summary>
 Private Sub BtnDigOut_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BtnDigOut.Click
-    M_203.digOutWord = CInt(EditDigOut.Text)   ' get output word from user
+    M_203.digOutWord = CInt(Val(EditDigOut.Text))   ' get output word from user
 
     'set digital output pattern
     setPtr_()
@@ -593,8 +595,12 @@ Private Sub CheckDAC2_CheckedChanged(ByVal eventSender As System.Object, ByVal e
     End If
 End Sub
 Private Sub EditAnalogOut_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles EditAnalogOut.TextChanged
-    ' Values over 5 are rejected. The typed value reaches dac1volts or dac2volts only while signed
-    ' on, and Send transmits whichever DAC is in DacToSet.
+    ' Values over 5 are rejected, and an empty or non-numeric box is left as it is. The typed value
+    ' reaches dac1volts or dac2volts only while signed on, and Send transmits whichever DAC is in
+    ' DacToSet.
+    If Not IsNumeric(EditAnalogOut.Text) Then
+        Exit Sub
+    End If
     If (EditAnalogOut.Text > 5) Then
         EditMsg.Text = EditMsg.Text & vbCrLf & "invalid analog output entry"
         EditAnalogOut.Text = CStr(M_203.dac1volts)
@@ -825,8 +831,9 @@ Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventAr
         EditMsg.Text = EditMsg.Text & vbCrLf & "Timer Signon call FAILED"
         EditMsg.Text = EditMsg.Text & vbCrLf & "Timer disabled"
         scrollText()
-        ' A failed sign-on stops polling. The button text is not changed here.
+        ' A failed sign-on stops polling, and the button offers to start it again.
         Timer1.Enabled = False
+        ThreadOrTimerStartStop.Text = "start thread/timer"
     Else
         EditMsg.Text = EditMsg.Text & vbCrLf & "Timer Signon call succeeded"
         System.Windows.Forms.Application.DoEvents()
@@ -924,7 +931,7 @@ Sub justGetConversion()
 
         'select DAC 2 output
         setPtr_()
-        retVal = ChangeAnalogOutput(1)
+        retVal = ChangeAnalogOutput(2)
         getPtr_()
         If retVal = 0 Then
             EditMsg.Text = EditMsg.Text & vbCrLf & "M_203.dac2volts initialized"
@@ -1084,7 +1091,10 @@ End Sub
 ''' with. Every call into the library in this form is preceded by setPtr_.
 ''' </summary>
 Sub setPtr_()
-    structPnt = System.Runtime.InteropServices.GCHandle.Alloc(M_203, System.Runtime.InteropServices.GCHandleType.Pinned).AddrOfPinnedObject()
+    ' The last call's pinned copy is released here, once the library is handed a new address.
+    If structHandle.IsAllocated Then structHandle.Free()
+    structHandle = System.Runtime.InteropServices.GCHandle.Alloc(M_203, System.Runtime.InteropServices.GCHandleType.Pinned)
+    structPnt = structHandle.AddrOfPinnedObject()
     retVal = SetPtrs(structPnt, NewScanBuff(0), BuffDebugMsg(0))
     ' M_203 is replaced by the structure read back from the pinned address. Code should read M_203
     ' only after this line, not before.

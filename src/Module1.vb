@@ -47,6 +47,7 @@ Module Module1
     Public BuffDebugMsg(255) As Byte
     Public M_203 As M203
     Public structPnt As IntPtr
+    Public structHandle As GCHandle
     Public CfgFileSpec As String
 	Public localAvg As Short
     Public IdComDev As Integer
@@ -78,7 +79,7 @@ Module Module1
     Public Declare Function MessageBox Lib "user32" Alias "MessageBoxA" (ByVal hwnd As Integer, ByVal lpText As String, ByVal lpCaption As String, ByVal wType As Integer) As Integer
     Public Declare Function GetModuleHandle Lib "kernel32" Alias "GetModuleHandleA" (ByVal lpModuleName As String) As Integer
     Public Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As Integer) As Integer
-    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
+    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 	
 	''' <summary>
 	''' Loads M203.cfg from the application folder into M_203 and the display globals, or loads
@@ -269,10 +270,10 @@ FileError:
 	''' during the wait.
 	''' </summary>
 	Public Sub Wait(ByRef WaitTime As Object)
-        Dim Finish As Double
+        Dim Finish As Date
 
-        Finish = VB.Timer + WaitTime
-        Do While Finish > VB.Timer
+        Finish = DateTime.UtcNow.AddSeconds(WaitTime)
+        Do While Finish > DateTime.UtcNow
             System.Windows.Forms.Application.DoEvents()
         Loop
 	End Sub

@@ -2,8 +2,8 @@
 #include <stdint.h>
 #include <time.h>
 
-void Sleep(int64_t milliseconds)
+void Sleep(uint32_t milliseconds)
 {
-    struct timespec t = { milliseconds / 1000, milliseconds % 1000 * 1000000 };
+    struct timespec t = { milliseconds / 1000, milliseconds % 1000 * 1000000L };
     nanosleep(&t, NULL);
 }

@@ -7,6 +7,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub GetConversionStartsUpOnceThenConvertsEachClick()
+        WriteCfg(Nothing, Nothing, Nothing, Nothing, Nothing, "0,4,2,TEXT,0,0,0,0")
         StartAndSignOn()
         Form.BtnGetConversion.PerformClick()
         For Each line In {"Version: 203", "Checksum OK", "M_203.dac1volts initialized", "M_203.dac2volts initialized", "System calibrated", "conversion succeeded"}
@@ -19,6 +20,12 @@ Public Class JobTests
         Form.BtnGetConversion.PerformClick()
         Assert.Equal("2.50000", Form.EditVoltage.Text.Trim())
         Assert.Equal(2, Split(Form.EditMsg.Text, "Version: 203").Length)
+
+        ' The start-up set DAC-2, which channel 1 reads, to M203.cfg's volts.
+        Form.EditChan.Text = "1"
+        Form.BtnChan.PerformClick()
+        Form.BtnGetConversion.PerformClick()
+        Assert.Equal("4.00000", Form.EditVoltage.Text.Trim())
     End Sub
 
     <Fact>
@@ -32,6 +39,7 @@ Public Class JobTests
         Form.BtnGetConversion.PerformClick()
         Assert.Equal("3.30000", Form.EditVoltage.Text.Trim())
 
+        Form.EditChan.Text = ""
         Form.EditChan.Text = "3"
         Assert.Contains("invalid channel entry", Form.EditMsg.Text)
         Assert.Equal("", Form.EditChan.Text)
@@ -53,6 +61,11 @@ Public Class JobTests
         Form.EditDigOut.Text = "300"
         Assert.Contains("invalid digital output entry", Form.EditMsg.Text)
         Assert.Equal("170", Form.EditDigOut.Text)
+
+        Form.EditDigOut.Text = ""
+        Form.BtnDigOut.PerformClick()
+        Form.BtnDigIn.PerformClick()
+        Assert.Equal("0", Form.EditDigIn.Text)
     End Sub
 
     <Fact>
@@ -68,6 +81,7 @@ Public Class JobTests
         Form.BtnGetConversion.PerformClick()
         Assert.Equal("2.50000", Form.EditVoltage.Text.Trim())
 
+        Form.EditAnalogOut.Text = ""
         Form.EditAnalogOut.Text = "7"
         Assert.Contains("invalid analog output entry", Form.EditMsg.Text)
     End Sub
@@ -98,6 +112,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub PollByTimerAlternatesChannels6And0()
+        WriteCfg(Nothing, Nothing, Nothing, Nothing, Nothing, "0,2,2,TEXT,0,0,0,0")
         StartAndSignOn()
         Form.Timer1.Interval = 500
         Tick(1)
@@ -108,6 +123,12 @@ Public Class JobTests
         Tick(2)
         Assert.Equal("0", Form.EditChan.Text)
         Assert.Equal("1.00000", Form.EditVoltage.Text.Trim())
+
+        ' The first tick's start-up set DAC-2, which channel 1 reads, to M203.cfg's volts.
+        Form.EditChan.Text = "1"
+        Form.BtnChan.PerformClick()
+        Form.BtnGetConversion.PerformClick()
+        Assert.Equal("2.00000", Form.EditVoltage.Text.Trim())
     End Sub
 
     Private Sub Tick(n As Integer)

@@ -14,6 +14,8 @@ Public Class SignOnTests
     <Fact>
     Public Sub TheNextSignOnUsesTheChangedComPortAndFailsOnAnotherPort()
         Start()
+        Form.EditCOM.Text = ""
+        Form.BtnCOM.PerformClick()
         Form.EditCOM.Text = "4"
         Form.BtnCOM.PerformClick()
         Assert.Contains("COM port changed", Form.EditMsg.Text)
