@@ -28,6 +28,16 @@ Public MustInherit Class Harness
     End Sub
 
     ''' <summary>
+    ''' Sends the channel and takes a conversion, as a user does; gives the volts shown.
+    ''' </summary>
+    Friend Function ConvertChannel(channel As String) As String
+        Form.EditChan.Text = channel
+        Form.BtnChan.PerformClick()
+        Form.BtnGetConversion.PerformClick()
+        Return Form.EditVoltage.Text.Trim()
+    End Function
+
+    ''' <summary>
     ''' Writes M203.cfg with the shipped lines, each line replaced where a replacement is given.
     ''' </summary>
     Protected Shared Sub WriteCfg(ParamArray replacements As String())

@@ -22,10 +22,7 @@ Public Class JobTests
         Assert.Equal(2, Split(Form.EditMsg.Text, "Version: 203").Length)
 
         ' The start-up set DAC-2, which channel 1 reads, to M203.cfg's volts.
-        Form.EditChan.Text = "1"
-        Form.BtnChan.PerformClick()
-        Form.BtnGetConversion.PerformClick()
-        Assert.Equal("4.00000", Form.EditVoltage.Text.Trim())
+        Assert.Equal("4.00000", ConvertChannel("1"))
     End Sub
 
     <Fact>
@@ -76,10 +73,7 @@ Public Class JobTests
         Assert.Equal("Send", Form.BtnAnalogOut.Text)
         Form.BtnAnalogOut.PerformClick()
         Assert.Contains("DAC change succeeded", Form.EditMsg.Text)
-        Form.EditChan.Text = "1"
-        Form.BtnChan.PerformClick()
-        Form.BtnGetConversion.PerformClick()
-        Assert.Equal("2.50000", Form.EditVoltage.Text.Trim())
+        Assert.Equal("2.50000", ConvertChannel("1"))
 
         Form.EditAnalogOut.Text = ""
         Form.EditAnalogOut.Text = "7"
@@ -125,10 +119,7 @@ Public Class JobTests
         Assert.Equal("1.00000", Form.EditVoltage.Text.Trim())
 
         ' The first tick's start-up set DAC-2, which channel 1 reads, to M203.cfg's volts.
-        Form.EditChan.Text = "1"
-        Form.BtnChan.PerformClick()
-        Form.BtnGetConversion.PerformClick()
-        Assert.Equal("2.00000", Form.EditVoltage.Text.Trim())
+        Assert.Equal("2.00000", ConvertChannel("1"))
     End Sub
 
     Private Sub Tick(n As Integer)
