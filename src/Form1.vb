@@ -755,7 +755,7 @@ End Sub
 ''' <summary>
 ''' One button both starts and stops polling. Either threadRun or a running timer counts as running.
 ''' </summary>
-Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ThreadOrTimerStartStop.Click
+Private Sub ThreadOrTimerStartStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ThreadOrTimerStartStop.Click
     If threadRun Or Timer1.Enabled Then
         threadRun = False
 
