@@ -274,7 +274,6 @@ Private Sub BtnGetConversion_Click(ByVal eventSender As System.Object, ByVal eve
         setPtr_()
         retVal = ChangeAnalogOutput(1)
         getPtr_()
-        Dim x1 As Object = M_203.dac1volts
 
         If retVal = 0 Then
             EditMsg.Text = EditMsg.Text & vbCrLf & "M_203.dac1volts initialized"
@@ -689,7 +688,6 @@ Sub myThread()
     Dim scanRate As Single
     Dim scanCntMult As Double
     Dim startTime As Double
-    Dim retVal2 As Short
 
     setPtr_()
     M_203.scanInterval = 0.1
@@ -784,14 +782,10 @@ End Sub
 ''' can dispatch another tick before this one returns, so keep the work shorter than the interval.
 ''' </summary>
 Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-    Static flg As Short = 0
-    Static cnt1 As Short = 0
-    Static state As Byte = 2
     Static ivl As Short = 0
     Dim scanRate As Single
     Dim scanCntMult As Double
     Dim startTime As Double
-    Dim retVal2 As Short
 
 
     ' ivl is Static, so it counts ticks across calls for the log messages.
@@ -915,7 +909,6 @@ Sub justGetConversion()
         setPtr_()
         retVal = ChangeAnalogOutput(1)
         getPtr_()
-        Dim x1 As Object = M_203.dac1volts
 
         If retVal = 0 Then
             EditMsg.Text = EditMsg.Text & vbCrLf & "M_203.dac1volts initialized"
