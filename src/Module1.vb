@@ -237,7 +237,7 @@ FileError:
 		M_203.wordCnt = 3
 		M_203.errorType = 0
 		M_203.bU = 1
-		M_203.filter_Renamed = 0
+		M_203.filter = 0
 		M_203.divideBy = 0
 		M_203.gain1 = 1
 		M_203.gain = 1
@@ -305,7 +305,7 @@ FileError:
         Public wordCnt As Short
         Public errorType As Integer
         Public bU As Integer
-        Public filter_Renamed As Short
+        Public filter As Short
         Public divideBy As Short
         Public gain As Double
         Public maxRate As Single

@@ -16,7 +16,7 @@ typedef struct {            /* field for field as Module1.M203 */
     int rawCount, digOutWord;
     short wordCnt;
     int errorType, bU;
-    short filter_Renamed, divideBy;
+    short filter, divideBy;
     double gain;
     float maxRate;
     short totalPeriods, modeRegLo, modeRegMid, modeRegHi, baud;
