@@ -29,7 +29,7 @@ Private Sub btnStartScan_Click(ByVal eventSender As System.Object, ByVal eventAr
     Dim ad_mode As Integer
     Dim scanCount As Short
     Dim retVal2 As Short
-    Dim n1 As Integer
+    Dim scansInBuffer As Integer
 
     scanCount = 0
 
@@ -136,11 +136,11 @@ Private Sub btnStartScan_Click(ByVal eventSender As System.Object, ByVal eventAr
 
         'show num of scans available
         setPtr_()
-        n1 = GetNumScansInBuffer()
-        TextBox1.Text = CStr(n1)
+        scansInBuffer = GetNumScansInBuffer()
+        TextBox1.Text = CStr(scansInBuffer)
         getPtr_()
 
-        If (n1 > 0) Then
+        If (scansInBuffer > 0) Then
             System.Windows.Forms.Application.DoEvents()
 
             'show info from one discrete scan
