@@ -671,10 +671,10 @@ Private Sub Form1_Load(ByVal eventSender As System.Object, ByVal eventArgs As Sy
     DigInToken = 128
     M_203.dataAcqMode = 1
     M_203.wordCnt = 3
-    fSignedOn = 0
+    fSignedOn = False
     CheckDAC1.Checked = True
     fDebugFile = 0 'set by CheckDbgFile before signing on, normally 0
-    fInvalidChanChange = 0 'not used in this app, normally 0
+    fInvalidChanChange = False 'set while EditChan_TextChanged clears the box, normally False
     threadRun = False
     curChan = 7
 
