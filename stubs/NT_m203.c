@@ -38,7 +38,6 @@ typedef struct {            /* field for field as Module1.M203 */
 #define FULL_SCALE 8388608.0 /* 2^23 counts for 5 V */
 
 static M203 rec;
-static unsigned char *scanBuff, *debugBuff;
 static float dacOut[2];
 static int digOutLatch;
 static FILE *debugFile;
@@ -89,8 +88,6 @@ static int toCount(double volts)
 short SetPtrs(M203 *structPnt, unsigned char *newScanBuff, unsigned char *buffDebugMsg)
 {
     memcpy(&rec, structPnt, sizeof rec);
-    scanBuff = newScanBuff;
-    debugBuff = buffDebugMsg;
     return 0;
 }
 
